@@ -428,8 +428,6 @@ Partial Class MainForm
         Me.dgvSubjects.AutoGenerateColumns = False
         Me.dgvSubjects.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvSubjects.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSubjectName, Me.Group, Me.colSubjectUnitID, Me.colSubjectNotes})
-        Me.dgvSubjects.DataMember = "Subjects"
-        Me.dgvSubjects.DataSource = Me.dsetMain
         Me.dgvSubjects.Location = New System.Drawing.Point(3, 44)
         Me.dgvSubjects.MultiSelect = False
         Me.dgvSubjects.Name = "dgvSubjects"
@@ -624,6 +622,13 @@ Partial Class MainForm
         '
         Me.dcolRawSample.ColumnName = "Sample"
         Me.dcolRawSample.DataType = GetType(Short)
+        CType(Me.dsetMain, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dtSubjects, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dtExperiments, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dtData, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dtRaw, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.dgvSubjects.DataMember = "Subjects"
+        Me.dgvSubjects.DataSource = Me.dsetMain
         '
         'grpExperiments
         '
@@ -645,11 +650,11 @@ Partial Class MainForm
         DataGridViewCellStyle16.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.dgvExperiments.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle16
         Me.dgvExperiments.AutoGenerateColumns = False
-        Me.dgvExperiments.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvExperiments.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvExperiments.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colExperimentName, Me.colExperimentNotes})
         Me.dgvExperiments.DataMember = "Experiments"
         Me.dgvExperiments.DataSource = Me.dsetMain
+        Me.dgvExperiments.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvExperiments.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvExperiments.Location = New System.Drawing.Point(3, 16)
         Me.dgvExperiments.MultiSelect = False
@@ -1333,29 +1338,29 @@ Partial Class MainForm
         '
         'lstSubjects
         '
-        Me.lstSubjects.DataSource = Me.dsetMain
-        Me.lstSubjects.DisplayMember = "Subjects.Subject_Name"
+        Me.lstSubjects.DataSource = Me.dtSubjects
+        Me.lstSubjects.DisplayMember = "Subject_Name"
         Me.lstSubjects.FormattingEnabled = True
         Me.lstSubjects.Location = New System.Drawing.Point(9, 32)
         Me.lstSubjects.Name = "lstSubjects"
         Me.lstSubjects.Size = New System.Drawing.Size(130, 56)
         Me.lstSubjects.TabIndex = 2
-        Me.lstSubjects.ValueMember = "Subjects.Subject_ID"
+        Me.lstSubjects.ValueMember = "Subject_ID"
         '
         'lstExperiments
         '
-        Me.lstExperiments.DataSource = Me.dsetMain
-        Me.lstExperiments.DisplayMember = "Experiments.Experiment_Name"
+        Me.lstExperiments.DataSource = Me.dtExperiments
+        Me.lstExperiments.DisplayMember = "Experiment_Name"
         Me.lstExperiments.FormattingEnabled = True
         Me.lstExperiments.Location = New System.Drawing.Point(145, 32)
         Me.lstExperiments.Name = "lstExperiments"
         Me.lstExperiments.Size = New System.Drawing.Size(130, 56)
         Me.lstExperiments.TabIndex = 2
-        Me.lstExperiments.ValueMember = "Experiments.Experiment_ID"
+        Me.lstExperiments.ValueMember = "Experiment_ID"
         '
         'txtGetUnit
         '
-        Me.txtGetUnit.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dsetMain, "Subjects.Unit_ID", True))
+        Me.txtGetUnit.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.dtSubjects, "Unit_ID", True))
         Me.txtGetUnit.Location = New System.Drawing.Point(76, 93)
         Me.txtGetUnit.Name = "txtGetUnit"
         Me.txtGetUnit.ReadOnly = True
@@ -1573,11 +1578,6 @@ Partial Class MainForm
         Me.tsSubjects.ResumeLayout(False)
         Me.tsSubjects.PerformLayout()
         CType(Me.dgvSubjects, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.dsetMain, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.dtSubjects, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.dtExperiments, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.dtData, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.dtRaw, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpExperiments.ResumeLayout(False)
         CType(Me.dgvExperiments, System.ComponentModel.ISupportInitialize).EndInit()
         Me.tabSetup.ResumeLayout(False)
