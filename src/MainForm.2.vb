@@ -436,6 +436,23 @@ Partial Public Class MainForm
 #Region "SerialPort"
 
     ''' <summary>
+    ''' Options > Serial Port: reopens SerialPort on the chosen port and keeps its name for the
+    ''' next start.
+    ''' </summary>
+    Private Sub SerialPorts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboOptionsSerialPorts.SelectedIndexChanged
+        If SerialPort.IsOpen Then SerialPort.Close()
+
+        Try
+            SerialPort.PortName = CStr(cboOptionsSerialPorts.SelectedItem)
+            SerialPort.Open()
+            My.Settings.CommPort = SerialPort.PortName
+            slblStatus.Text = "Opened " & SerialPort.PortName
+        Catch Ex As Exception
+            slblStatus.Text = "Could not open " & CStr(cboOptionsSerialPorts.SelectedItem) & ": " & Ex.Message
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Raised on a serial-port worker thread, not the UI thread. Averaging and Stable expect a
     ''' fixed-length result record; Streaming expects comma-separated lines ended by carriage
     ''' returns.
