@@ -39,7 +39,7 @@ Partial Class MainForm
         Me.tsSubjects = New System.Windows.Forms.ToolStrip
         Me.tsbImportSubjects = New System.Windows.Forms.ToolStripButton
         Me.tsbExportSubjects = New System.Windows.Forms.ToolStripButton
-        Me.dgvSubjects = New System.Windows.Forms.DataGridView
+        Me.dgvSubjects = New EntryGrid
         Me.colSubjectName = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.Group = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colSubjectUnitID = New System.Windows.Forms.DataGridViewTextBoxColumn
@@ -73,7 +73,7 @@ Partial Class MainForm
         Me.dcolRawDatetime = New System.Data.DataColumn
         Me.dcolRawSample = New System.Data.DataColumn
         Me.grpExperiments = New System.Windows.Forms.GroupBox
-        Me.dgvExperiments = New System.Windows.Forms.DataGridView
+        Me.dgvExperiments = New EntryGrid
         Me.colExperimentName = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colExperimentNotes = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.tabSetup = New System.Windows.Forms.TabPage

@@ -1,0 +1,97 @@
+''' <summary>
+''' The grid of the Subjects and Experiments tables, where the user types new rows into the grid's
+''' new row. Under Mono, DataGridView enters its new row with the current cell still on it and then
+''' calls the data source's AddNew; that cancels itself and runs AddNew again, which leaves an empty
+''' row in the table beside the typed one, and it does so as well when the list merely changes
+''' (a file read, an import), where the pending row keeps the grid from showing the rows read.
+''' In that case (.NET never has the current cell on the new row here) this grid skips AddNew: on
+''' the user's own click or key it adds a row to the table and moves onto it, and it takes that
+''' row out again if the user leaves it without typing anything.
+''' </summary>
+Public Class EntryGrid
+    Inherits DataGridView
+
+    Private UserInput As Boolean
+    Private AddedRow As DataRow
+    Private AddedValues() As Object
+
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        UserInput = True
+        Try
+            MyBase.OnMouseDown(e)
+        Finally
+            UserInput = False
+        End Try
+    End Sub
+
+    Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+        UserInput = True
+        Try
+            Return MyBase.ProcessDataGridViewKey(e)
+        Finally
+            UserInput = False
+        End Try
+    End Function
+
+    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+        Dim Column As Integer
+        Dim Table As DataTable
+
+        If CurrentCell Is Nothing OrElse CurrentCell.RowIndex <> NewRowIndex Then
+            MyBase.OnUserAddedRow(e)
+            Exit Sub
+        End If
+        If Not UserInput Then Exit Sub
+
+        Column = CurrentCell.ColumnIndex
+        Table = CType(CType(BindingContext(DataSource, DataMember), CurrencyManager).List, DataView).Table
+        AddedRow = Table.NewRow()
+        AddedValues = AddedRow.ItemArray
+        Try
+            Table.Rows.Add(AddedRow)
+        Catch Ex As ConstraintException
+            ' Another row already holds the new row's empty values, such as a subject without a
+            ' name: reported as the grid reports a rejected entry.
+            AddedRow = Nothing
+            CurrentCell = Rows(NewRowIndex - 1).Cells(Column)
+            OnDataError(True, New DataGridViewDataErrorEventArgs(Ex, Column, NewRowIndex - 1, DataGridViewDataErrorContexts.Commit))
+            Exit Sub
+        End Try
+        CurrentCell = Rows(NewRowIndex - 1).Cells(Column)
+    End Sub
+
+    Protected Overrides Sub OnRowLeave(ByVal e As DataGridViewCellEventArgs)
+        MyBase.OnRowLeave(e)
+        If AddedRow IsNot Nothing Then BeginInvoke(New MethodInvoker(AddressOf RemoveUntypedRow))
+    End Sub
+
+    Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+        MyBase.OnLeave(e)
+        If AddedRow IsNot Nothing Then BeginInvoke(New MethodInvoker(AddressOf RemoveUntypedRow))
+    End Sub
+
+    ''' <summary>
+    ''' Takes out the row added for the user once the user is elsewhere and none of its values was
+    ''' typed.
+    ''' </summary>
+    Private Sub RemoveUntypedRow()
+        If AddedRow Is Nothing OrElse IsCurrentCellInEditMode Then Exit Sub
+        If AddedRow.RowState = DataRowState.Detached Then
+            AddedRow = Nothing
+            Exit Sub
+        End If
+        If ContainsFocus AndAlso CurrentRow IsNot Nothing AndAlso CurrentRow.Index < Rows.Count - 1 Then
+            If CType(CurrentRow.DataBoundItem, DataRowView).Row Is AddedRow Then Exit Sub
+        End If
+
+        For i As Integer = 0 To AddedValues.Length - 1
+            If Not Object.Equals(AddedRow(i), AddedValues(i)) Then
+                AddedRow = Nothing
+                Exit Sub
+            End If
+        Next
+        AddedRow.Delete()
+        AddedRow = Nothing
+    End Sub
+
+End Class
