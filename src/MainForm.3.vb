@@ -373,13 +373,7 @@ Partial Public Class MainForm
 	''' </summary>
 	Private Sub ImportSubjects_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbImportSubjects.Click
 
-		Dim fileStream As FileStream
-		Dim streamReader As StreamReader
 		Dim fd As New OpenFileDialog
-		Dim drSubject As DataRow
-		Dim liPos As Integer
-
-		Dim line As String
 
 		fd.Title = "Import Subject List"
 		fd.Filter = "Subject List (*.txt)|*.txt"
@@ -388,7 +382,19 @@ Partial Public Class MainForm
 			Exit Sub
 		End If
 
-		fileStream = New FileStream(fd.FileName, FileMode.Open, FileAccess.Read)
+		ImportSubjectList(fd.FileName)
+	End Sub
+
+	Private Sub ImportSubjectList(ByVal Filename As String)
+
+		Dim fileStream As FileStream
+		Dim streamReader As StreamReader
+		Dim drSubject As DataRow
+		Dim liPos As Integer
+
+		Dim line As String
+
+		fileStream = New FileStream(Filename, FileMode.Open, FileAccess.Read)
 		streamReader = New StreamReader(fileStream)
 
 		' An import replaces the whole subject list.
@@ -460,10 +466,6 @@ Partial Public Class MainForm
 	Private Sub ExportSubjects_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbExportSubjects.Click
 
 		Dim fd As New SaveFileDialog
-		Dim fileStream As FileStream
-		Dim filestreamWriter As StreamWriter
-
-		Dim line As String
 
 		fd.Title = "Export Subject List"
 		fd.Filter = "Subject List (*.txt)|*.txt"
@@ -472,7 +474,17 @@ Partial Public Class MainForm
 			Exit Sub
 		End If
 
-		fileStream = New FileStream(fd.FileName, FileMode.Create, FileAccess.ReadWrite)
+		ExportSubjectList(fd.FileName)
+	End Sub
+
+	Private Sub ExportSubjectList(ByVal Filename As String)
+
+		Dim fileStream As FileStream
+		Dim filestreamWriter As StreamWriter
+
+		Dim line As String
+
+		fileStream = New FileStream(Filename, FileMode.Create, FileAccess.ReadWrite)
 		filestreamWriter = New StreamWriter(fileStream)
 
 		For Each lrow As DataGridViewRow In dgvSubjects.Rows

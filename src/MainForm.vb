@@ -39,6 +39,8 @@ Partial Public Class MainForm
         For Each Row As DataRow In dtData.Rows
             SubjectRow = Row.GetParentRow("SubjectsData")
             ExperimentRow = Row.GetParentRow("ExperimentsData")
+            ' A file that failed to read may leave rows without their subject or experiment.
+            If SubjectRow Is Nothing OrElse ExperimentRow Is Nothing Then Continue For
 
             ViewRow = New DataGridViewRow
             ViewRow.CreateCells(dgvViewData)
@@ -58,6 +60,7 @@ Partial Public Class MainForm
         For Each Row As DataRow In dtRaw.Rows
             SubjectRow = Row.GetParentRow("SubjectsRaw")
             ExperimentRow = Row.GetParentRow("ExperimentsRaw")
+            If SubjectRow Is Nothing OrElse ExperimentRow Is Nothing Then Continue For
 
             ViewRow = New DataGridViewRow
             ViewRow.CreateCells(dgvViewRaw)
