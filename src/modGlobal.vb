@@ -46,7 +46,7 @@ Public Module modGlobal
     '   23-33  a space and the right grams, the same way
     '   34-93  spaces
     '   94-95  CR LF
-    ' For example "@001 012 003    1234.50      987.25" followed by 60 spaces and CR LF.
+    ' For example "@001 012 003    1234.50     987.25" followed by 60 spaces and CR LF.
     Public Function TranslateMeasurement(ByVal Record As String) As InCapData
         TranslateMeasurement.Unit = CInt(Record.Substring(1, 3))
         TranslateMeasurement.Animal = CInt(Record.Substring(5, 3))
