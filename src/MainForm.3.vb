@@ -746,7 +746,12 @@ Partial Public Class MainForm
 #Region " Menu and Help "
 
 	Private Sub HelpContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpContents.Click
-		Process.Start(My.Application.Info.DirectoryPath & "\InCap.hlp")
+		Try
+			Process.Start(My.Application.Info.DirectoryPath & "\InCap.hlp")
+		Catch Ex As System.ComponentModel.Win32Exception
+			' Mono starts no viewer for a file that is not a program; xdg-open does.
+			Process.Start("xdg-open", """" & IO.Path.Combine(My.Application.Info.DirectoryPath, "InCap.hlp") & """")
+		End Try
 	End Sub
 	Private Sub HelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
 		AboutForm.ShowDialog()
