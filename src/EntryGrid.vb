@@ -44,6 +44,11 @@ Public Class EntryGrid
         If Not UserInput Then Exit Sub
 
         Column = CurrentCell.ColumnIndex
+        If Untyped() Then
+            ' The row added before is still empty: the user goes back to it.
+            CurrentCell = Rows.Cast(Of DataGridViewRow).First(Function(Row) Row.DataBoundItem IsNot Nothing AndAlso CType(Row.DataBoundItem, DataRowView).Row Is AddedRow).Cells(Column)
+            Exit Sub
+        End If
         Table = CType(CType(BindingContext(DataSource, DataMember), CurrencyManager).List, DataView).Table
         AddedRow = Table.NewRow()
         AddedValues = AddedRow.ItemArray
@@ -75,23 +80,24 @@ Public Class EntryGrid
     ''' typed.
     ''' </summary>
     Private Sub RemoveUntypedRow()
-        If AddedRow Is Nothing OrElse IsCurrentCellInEditMode Then Exit Sub
-        If AddedRow.RowState = DataRowState.Detached Then
-            AddedRow = Nothing
-            Exit Sub
-        End If
-        If ContainsFocus AndAlso CurrentRow IsNot Nothing AndAlso CurrentRow.Index < Rows.Count - 1 Then
+        If IsCurrentCellInEditMode OrElse Not Untyped() Then Exit Sub
+        If ContainsFocus AndAlso CurrentRow IsNot Nothing AndAlso CurrentRow.DataBoundItem IsNot Nothing Then
             If CType(CurrentRow.DataBoundItem, DataRowView).Row Is AddedRow Then Exit Sub
         End If
 
-        For i As Integer = 0 To AddedValues.Length - 1
-            If Not Object.Equals(AddedRow(i), AddedValues(i)) Then
-                AddedRow = Nothing
-                Exit Sub
-            End If
-        Next
         AddedRow.Delete()
         AddedRow = Nothing
     End Sub
+
+    ''' <summary>
+    ''' Whether the row added for the user is still in the table with none of its values typed.
+    ''' </summary>
+    Private Function Untyped() As Boolean
+        If AddedRow Is Nothing OrElse AddedRow.RowState = DataRowState.Detached Then Return False
+        For i As Integer = 0 To AddedValues.Length - 1
+            If Not Object.Equals(AddedRow(i), AddedValues(i)) Then Return False
+        Next
+        Return True
+    End Function
 
 End Class
