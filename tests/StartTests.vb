@@ -1,7 +1,5 @@
-Imports System.Threading
-
 ''' <summary>
-''' The program as its Main starts it: My.Application.Run, on a thread of its own.
+''' The program as its Main starts it: My.Application.Run, on the tests' form thread.
 ''' </summary>
 Public Class StartTests
 
@@ -9,10 +7,11 @@ Public Class StartTests
     ''' Runs the program with Args and hands its window to Check once it shows; then closes it.
     ''' </summary>
     Friend Shared Sub RunProgram(ByVal Args() As String, ByVal Check As Action(Of MainForm))
-        Dim Failure As Exception = Nothing
         Dim Checked As Boolean = False
-        Dim Thread As New Thread(
+
+        UI.OnFormThread(
             Sub()
+                Dim Failure As Exception = Nothing
                 Dim Timer As New System.Windows.Forms.Timer With {.Interval = 200}
                 AddHandler Timer.Tick,
                     Sub()
@@ -25,16 +24,13 @@ Public Class StartTests
                         Catch Ex As Exception
                             Failure = Ex
                         End Try
-                        Form.Close()
+                        If Not Form.IsDisposed Then Form.Close()
                     End Sub
                 Timer.Start()
                 Global.InCap.My.MyProject.Application.Run(Args)
+                Timer.Dispose()
+                If Failure IsNot Nothing Then Throw Failure
             End Sub)
-
-        Thread.SetApartmentState(ApartmentState.STA)
-        Thread.Start()
-        Assert.True(Thread.Join(60000), "the program did not end after its window closed")
-        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
         Assert.True(Checked, "the window never showed")
     End Sub
 

@@ -14,36 +14,70 @@ Friend Class UI
     Public ReadOnly Shown As New List(Of String)
     Private WithEvents Answer As New System.Windows.Forms.Timer With {.Interval = 50}
 
+    Private Shared ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private Shared ReadOnly Worker As Thread = StartWorker()
+
+    Private Shared Function StartWorker() As Thread
+        Dim Worker As New Thread(
+            Sub()
+                For Each Steps As Action In Work.GetConsumingEnumerable()
+                    Steps()
+                Next
+            End Sub)
+        Worker.IsBackground = True
+        Worker.SetApartmentState(ApartmentState.STA)
+        Worker.Start()
+        Return Worker
+    End Function
+
+    ''' <summary>
+    ''' Runs Steps on the one thread that holds the program's windows in every test, as the
+    ''' program has one: Mono ties its Windows Forms synchronization context to the first of them.
+    ''' </summary>
+    Public Shared Sub OnFormThread(ByVal Steps As Action)
+        Dim Failure As Exception = Nothing
+        Dim Done As New ManualResetEventSlim
+
+        Work.Add(
+            Sub()
+                Try
+                    Steps()
+                Catch Ex As Exception
+                    Failure = Ex
+                Finally
+                    Done.Set()
+                End Try
+            End Sub)
+        Assert.True(Worker.IsAlive And Done.Wait(TimeSpan.FromMinutes(2)), "the form's thread did not finish")
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
+    End Sub
+
     ''' <summary>
     ''' Units are the addresses of the units present; Loads the lines of their loads file.
     ''' </summary>
     Public Shared Sub Run(ByVal Units As String, ByVal Loads As String(), ByVal Test As Action(Of UI))
         Dim LoadFile As String = Path.GetTempFileName()
-        Dim Failure As Exception = Nothing
-        Dim Thread As New Thread(
-            Sub()
-                Dim Ui As New UI
-                Try
-                    Ui.Form = Global.InCap.My.MyProject.Forms.MainForm
-                    Ui.Form.Show()
-                    Ui.Answer.Start()
-                    Test(Ui)
-                Catch Ex As Exception
-                    Failure = Ex
-                Finally
-                    Ui.Answer.Stop()
-                    Ui.Form.Dispose()
-                End Try
-            End Sub)
 
         File.WriteAllLines(LoadFile, Loads)
         Environment.SetEnvironmentVariable("INCAP_UNITS", Units)
         Environment.SetEnvironmentVariable("INCAP_LOADS", LoadFile)
-        Thread.SetApartmentState(ApartmentState.STA)
-        Thread.Start()
-        Thread.Join()
-        File.Delete(LoadFile)
-        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString(), Failure)
+        Try
+            OnFormThread(
+                Sub()
+                    Dim Ui As New UI
+                    Try
+                        Ui.Form = Global.InCap.My.MyProject.Forms.MainForm
+                        Ui.Form.Show()
+                        Ui.Answer.Start()
+                        Test(Ui)
+                    Finally
+                        Ui.Answer.Dispose()
+                        Ui.Form.Dispose()
+                    End Try
+                End Sub)
+        Finally
+            File.Delete(LoadFile)
+        End Try
     End Sub
 
     ''' <summary>
@@ -87,6 +121,34 @@ Friend Class UI
         Box.Focus()
         Form.SelectNextControl(Box, True, True, True, True)
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the cell of Grid at Row and Column, through the grid's own mouse handling.
+    ''' </summary>
+    Public Sub Click(ByVal Grid As DataGridView, ByVal Row As Integer, ByVal Column As Integer)
+        Dim Box As Drawing.Rectangle = Grid.GetCellDisplayRectangle(Column, Row, False)
+        Dim Press As New MouseEventArgs(MouseButtons.Left, 1, Box.X + 4, Box.Y + 4, 0)
+
+        Grid.Focus()
+        Handle(Grid, "OnMouseDown", Press)
+        Handle(Grid, "OnMouseUp", Press)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Types Text into the current cell of Grid and presses Key, through the grid's own key
+    ''' handling.
+    ''' </summary>
+    Public Sub Type(ByVal Grid As DataGridView, ByVal Text As String, ByVal Key As Keys)
+        Grid.BeginEdit(True)
+        Grid.EditingControl.Text = Text
+        Handle(Grid, "ProcessDataGridViewKey", New KeyEventArgs(Key))
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Handle(ByVal Grid As DataGridView, ByVal Name As String, ByVal Args As EventArgs)
+        GetType(DataGridView).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {Args})
     End Sub
 
     Public Function Status() As String
