@@ -1,12 +1,12 @@
 ''' <summary>
-''' The grid of the Subjects and Experiments tables, where the user types new rows into the grid's
-''' new row. Under Mono, DataGridView enters its new row with the current cell still on it and then
-''' calls the data source's AddNew; that cancels itself and runs AddNew again, which leaves an empty
-''' row in the table beside the typed one, and it does so as well when the list merely changes
-''' (a file read, an import), where the pending row keeps the grid from showing the rows read.
-''' In that case (.NET never has the current cell on the new row here) this grid skips AddNew: on
-''' the user's own click or key it adds a row to the table and moves onto it, and it takes that
-''' row out again if the user leaves it without typing anything.
+''' The grid of the subjects and of the experiments, where the user types new rows into the grid's
+''' new row. Mono's DataGridView calls the data source's AddNew as soon as its current cell enters
+''' the new row, cancels itself on the way and calls AddNew again, which leaves an empty row in the
+''' table. It also enters the new row when the list merely changes (a file read, an import), and
+''' the row it then holds pending keeps it from showing the rows read. So where the current cell is
+''' on the new row when OnUserAddedRow runs, which .NET never has, this grid calls no AddNew: on the
+''' user's own click or key it adds a row to the table and moves onto it, and it takes that row out
+''' again once the user has left it without typing anything.
 ''' </summary>
 Public Class EntryGrid
     Inherits DataGridView
