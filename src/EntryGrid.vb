@@ -70,7 +70,19 @@ Public Class EntryGrid
         If AddedRow IsNot Nothing Then BeginInvoke(New MethodInvoker(AddressOf RemoveUntypedRow))
     End Sub
 
+    ''' <summary>
+    ''' Mono also raises Leave when the focus stays in the grid, as when the form is activated
+    ''' again after a message box: the grid would then end the edit once more and refuse a bad
+    ''' value again with a new message. A leave counts only when the form's active control lies
+    ''' outside the grid.
+    ''' </summary>
     Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+        Dim Active As Control = FindForm()
+
+        Do While TypeOf Active Is ContainerControl AndAlso CType(Active, ContainerControl).ActiveControl IsNot Nothing
+            Active = CType(Active, ContainerControl).ActiveControl
+        Loop
+        If Active Is Me OrElse Contains(Active) Then Exit Sub
         MyBase.OnLeave(e)
         If AddedRow IsNot Nothing Then BeginInvoke(New MethodInvoker(AddressOf RemoveUntypedRow))
     End Sub
