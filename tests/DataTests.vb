@@ -25,8 +25,6 @@ Public Class DataTests
                 Ui.Click(Grid, Grid.NewRowIndex, 0)
                 Ui.Type(Grid, "Rat2", Keys.Tab)
                 Ui.Type(Grid, "B", Keys.Tab)
-                Ui.Type(Grid, "300", Keys.Tab)
-                Ui.Type(Grid, "abc", Keys.Tab)
                 Ui.Type(Grid, "4", Keys.Enter)
                 Ui.Click(Grid, Grid.NewRowIndex, 0)
                 Ui.Click(Grid, 0, 0)
@@ -40,11 +38,37 @@ Public Class DataTests
                 Assert.Equal({"Exp1"}, Ui.Form.dtExperiments.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row("Experiment_Name"))))
                 Assert.Equal({"Rat1", "Rat2"}, Listed(Ui.Form.lstSubjects))
                 Assert.Equal({"Exp1"}, Listed(Ui.Form.lstExperiments))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefusedUnitIdIsShownOnceAndItsCellStaysOpen()
+        UI.Run("1", UnitTests.Loads,
+            Sub(Ui)
+                Dim Grid As DataGridView = Ui.Form.dgvSubjects
+                Dim Refuse =
+                    Sub(Name As String, Refused As String, Valid As String)
+                        Dim Messages As Integer = Ui.Shown.Count
+                        Ui.Click(Grid, Grid.NewRowIndex, 0)
+                        Ui.Type(Grid, Name, Keys.Tab)
+                        Ui.Type(Grid, "A", Keys.Tab)
+                        Ui.Type(Grid, Refused, Keys.Tab)
+                        Ui.Reactivate()
+                        Assert.Equal(Messages + 1, Ui.Shown.Count)
+                        Assert.True(Grid.IsCurrentCellInEditMode)
+                        Assert.Equal({Ui.Form.colSubjectUnitID.Index, Refused}, {Grid.CurrentCell.ColumnIndex, Grid.EditingControl.Text})
+                        Ui.Type(Grid, Valid, Keys.Tab)
+                    End Sub
+
+                Refuse("Rat1", "300", "3")
+                Refuse("Rat2", "abc", "4")
+                Ui.Click(Grid, 0, 0)
+
+                Assert.Equal({"Rat1|A|3|", "Rat2|A|4|"}, Subjects(Ui))
                 ' Mono parses the typed value before CellValidating, so "abc" is refused by the
                 ' program's DataError handler with the parse message.
                 Assert.Equal("Unit ID must be a number between 0 and 255", Ui.Shown(0))
                 Assert.Contains("abc", Ui.Shown(1))
-                Assert.Equal(2, Ui.Shown.Count)
             End Sub)
     End Sub
 

@@ -147,6 +147,18 @@ Friend Class UI
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Gives the window back the activation that a desktop's window manager gives it when a
+    ''' message box closes, which Xvfb alone never sends.
+    ''' </summary>
+    Public Sub Reactivate()
+        ' WM_ACTIVATE with WA_ACTIVE
+        Dim Activate As Message = Message.Create(Form.Handle, &H6, New IntPtr(1), IntPtr.Zero)
+
+        GetType(Form).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Activate})
+        Application.DoEvents()
+    End Sub
+
     Private Shared Sub Handle(ByVal Grid As DataGridView, ByVal Name As String, ByVal Args As EventArgs)
         GetType(DataGridView).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {Args})
     End Sub
