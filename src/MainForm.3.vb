@@ -240,13 +240,14 @@ Partial Public Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Only automatic mode reacts to an unstable reading. Ad hoc and interactive modes ignore it.
+	''' Only automatic mode reacts to an unstable reading, and only while its run is measuring
+	''' (state 101). Ad hoc and interactive modes ignore it.
 	''' </summary>
 	Private Sub UnstableReceived()
 
 		' we received a measurement that was not stable
 		' what do we do depends on user preference
-		If OperatingMode = OperatingModeType.FullyAutomatic Then
+		If OperatingMode = OperatingModeType.FullyAutomatic And State = 101 Then
 			If chkImmediateRetry.Checked Then
 				' try again
 				GetMeasurement(False)
