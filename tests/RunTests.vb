@@ -102,6 +102,32 @@ Public Class RunTests
     End Sub
 
     <Fact>
+    Public Sub StopDuringAnUnstableReadingStartsNoNewMeasurement()
+        For Each Immediate As Boolean In {True, False}
+            UI.Run("1", {"40,60", "60,40"},
+                Sub(Ui)
+                    Ui.AddSubject("Rat1", "A", 1)
+                    Ui.AddExperiment("Baseline")
+                    Ui.ShowTab(Ui.Form.tabSetup)
+                    Ui.Form.optMeasurementStable.Checked = True
+                    Ui.Form.numSampleTimeout.Value = 5
+                    Ui.Form.optModeAuto.Checked = True
+                    Ui.Form.numInterTrialnterval.Value = 1
+                    Ui.Form.chkImmediateRetry.Checked = Immediate
+                    Ui.ShowTab(Ui.Form.tabExecute)
+
+                    Ui.Form.cmdStart.PerformClick()
+                    Ui.Form.cmdStop.PerformClick()
+
+                    Assert.False(UI.WaitFor(Function() Ui.Form.lblExperimentStatus1.Text <> "Idle", 2))
+                    AssertControlsBack(Ui)
+                    Ui.ShowTab(Ui.Form.tabSetup)
+                    Assert.Same(Ui.Form.tabSetup, Ui.Form.tabsMain.SelectedTab)
+                End Sub)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub StopEndsARunThatKeepsTheExecuteTab()
         UI.Run("1", UnitTests.Loads,
             Sub(Ui)
