@@ -354,12 +354,15 @@ Partial Public Class MainForm
 
 	''' <summary>
 	''' Runs once for every changed row, so an import of N lines rebuilds the view and the
-	''' statistics N times.
+	''' statistics N times. The Execute lists then select the binding's current row, as on .NET:
+	''' Mono's lists lose their selection when their table gains rows, typed, read or imported.
 	''' </summary>
 	Private Sub SubjectExperiment_Changed(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs) Handles dtSubjects.RowChanged, dtExperiments.RowChanged
 		' a row has been added, modified, deleted or a subject/experiment
 		ReadDataToView()
 		ReCalc()
+		lstSubjects.SelectedIndex = BindingContext(dtSubjects).Position
+		lstExperiments.SelectedIndex = BindingContext(dtExperiments).Position
 	End Sub
 
 	Private Sub Grid_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvSubjects.DataError
