@@ -74,11 +74,12 @@ Public Class DataTests
 
     <Fact>
     Public Sub ExportedSubjectListImportsBackTheSameSubjects()
-        UI.Run("1", UnitTests.Loads,
+        UI.Run("3", UnitTests.Loads,
             Sub(Ui)
                 Dim List As String = Path.GetTempFileName()
                 File.WriteAllLines(List, {"Rat1" & vbTab & "A" & vbTab & "3" & vbTab & "left hind", "Rat2" & vbTab & "B" & vbTab & "5" & vbTab & "right"})
                 Ui.AddSubject("Old", "X", 1)
+                Ui.AddExperiment("Baseline")
 
                 Ui.PrivateMember("ImportSubjectList", List)
                 Assert.Equal({"Rat1|A|3|left hind", "Rat2|B|5|right"}, Subjects(Ui))
@@ -87,6 +88,9 @@ Public Class DataTests
                 Ui.PrivateMember("ImportSubjectList", List)
 
                 Assert.Equal({"Rat1|A|3|left hind", "Rat2|B|5|right"}, Subjects(Ui))
+                Ui.ShowTab(Ui.Form.tabExecute)
+                Assert.True(Ui.Measure(Function() Ui.Form.dtData.Rows.Count = 1))
+                Assert.Equal("Rat1", Ui.Form.dtData.Rows(0).GetParentRow("SubjectsData")("Subject_Name"))
                 File.Delete(List)
             End Sub)
     End Sub
@@ -99,7 +103,9 @@ Public Class DataTests
                 Dim BadFile As String = Path.GetTempFileName()
                 File.WriteAllText(BadFile, "not a data file")
                 Ui.AddSubject("Rat1", "A", 1)
+                Ui.AddSubject("Rat2", "B", 1)
                 Ui.AddExperiment("Baseline")
+                Ui.AddExperiment("Second")
                 Ui.ShowTab(Ui.Form.tabExecute)
                 Assert.True(Ui.Measure(Function() Ui.Form.dtData.Rows.Count = 1))
                 Ui.Form.optMeasurementStreaming.Checked = True
@@ -113,13 +119,15 @@ Public Class DataTests
 
                 Ui.Form.OpenFile(DataFile)
                 Assert.EndsWith(" - " & DataFile, Ui.Form.Text)
-                Assert.Equal({"Rat1|A|1|"}, Subjects(Ui))
-                Assert.Equal(2, Ui.Form.dgvSubjects.Rows.Count)
+                Assert.Equal({"Rat1|A|1|", "Rat2|B|1|"}, Subjects(Ui))
+                Assert.Equal(3, Ui.Form.dgvSubjects.Rows.Count)
                 Assert.Equal({"Rat1", "50.50"}, {Ui.Cell(Ui.Form.dgvViewData, 0, Ui.Form.colViewSubjectName), Ui.Cell(Ui.Form.dgvViewData, 0, Ui.Form.colViewLeft)})
                 Assert.Equal(5, Ui.Form.dgvViewRaw.Rows.Count)
                 Assert.Equal("1", Ui.Cell(Ui.Form.dgvStat, 0, Ui.Form.colStatCount))
 
                 Assert.True(Ui.Measure(Function() Ui.Form.dtData.Rows.Count = 2))
+                Dim Added As DataRow = Ui.Form.dtData.Rows(1)
+                Assert.Equal({"Rat1", "Baseline", "2"}, {CStr(Added.GetParentRow("SubjectsData")("Subject_Name")), CStr(Added.GetParentRow("ExperimentsData")("Experiment_Name")), CStr(Added("Trial"))})
                 Dim Saved As New DataSet
                 Saved.ReadXml(DataFile)
                 Assert.Equal(2, Saved.Tables("Data").Rows.Count)
