@@ -4,65 +4,44 @@
 ''' the new row, cancels itself on the way and calls AddNew again, which leaves an empty row in the
 ''' table. It also enters the new row when the list merely changes (a file read, an import), and
 ''' the row it then holds pending keeps it from showing the rows read. So where the current cell is
-''' on the new row when OnUserAddedRow runs, which .NET never has, this grid calls no AddNew: on the
-''' user's own click or key it adds a row to the table and moves onto it, and it takes that row out
-''' again once the user has left it without typing anything.
+''' on the new row when OnUserAddedRow runs, which .NET never has, this grid calls no AddNew: only
+''' when the user begins to type into the new row does it add a row to the table and move the edit
+''' onto it, and it takes that row out again once the user has left it without typing anything.
 ''' </summary>
 Public Class EntryGrid
     Inherits DataGridView
 
-    Private UserInput As Boolean
     Private AddedRow As DataRow
     Private AddedValues() As Object
 
-    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
-        UserInput = True
-        Try
-            MyBase.OnMouseDown(e)
-        Finally
-            UserInput = False
-        End Try
+    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+        If CurrentCell Is Nothing OrElse CurrentCell.RowIndex <> NewRowIndex Then MyBase.OnUserAddedRow(e)
     End Sub
 
-    Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
-        UserInput = True
-        Try
-            Return MyBase.ProcessDataGridViewKey(e)
-        Finally
-            UserInput = False
-        End Try
-    End Function
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        Dim View As DataView = CType(CType(BindingContext(DataSource, DataMember), CurrencyManager).List, DataView)
 
-    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
-        Dim Column As Integer
-        Dim Table As DataTable
-
-        If CurrentCell Is Nothing OrElse CurrentCell.RowIndex <> NewRowIndex Then
-            MyBase.OnUserAddedRow(e)
+        ' On .NET the new row already stands for a row that the grid added to the view.
+        If e.RowIndex <> NewRowIndex OrElse View.Count > NewRowIndex Then
+            MyBase.OnCellBeginEdit(e)
             Exit Sub
         End If
-        If Not UserInput Then Exit Sub
+        e.Cancel = True
 
-        Column = CurrentCell.ColumnIndex
-        If Untyped() Then
-            ' The row added before is still empty: the user goes back to it.
-            CurrentCell = Rows.Cast(Of DataGridViewRow).First(Function(Row) Row.DataBoundItem IsNot Nothing AndAlso CType(Row.DataBoundItem, DataRowView).Row Is AddedRow).Cells(Column)
-            Exit Sub
-        End If
-        Table = CType(CType(BindingContext(DataSource, DataMember), CurrencyManager).List, DataView).Table
-        AddedRow = Table.NewRow()
+        AddedRow = View.Table.NewRow()
         AddedValues = AddedRow.ItemArray
         Try
-            Table.Rows.Add(AddedRow)
+            View.Table.Rows.Add(AddedRow)
         Catch Ex As ConstraintException
             ' Another row already holds the new row's empty values, such as a subject without a
             ' name: reported as the grid reports a rejected entry.
             AddedRow = Nothing
-            CurrentCell = Rows(NewRowIndex - 1).Cells(Column)
-            OnDataError(True, New DataGridViewDataErrorEventArgs(Ex, Column, NewRowIndex - 1, DataGridViewDataErrorContexts.Commit))
+            CurrentCell = Rows(NewRowIndex - 1).Cells(e.ColumnIndex)
+            OnDataError(True, New DataGridViewDataErrorEventArgs(Ex, e.ColumnIndex, NewRowIndex - 1, DataGridViewDataErrorContexts.Commit))
             Exit Sub
         End Try
-        CurrentCell = Rows(NewRowIndex - 1).Cells(Column)
+        CurrentCell = Rows(NewRowIndex - 1).Cells(e.ColumnIndex)
+        BeginEdit(True)
     End Sub
 
     Protected Overrides Sub OnRowLeave(ByVal e As DataGridViewCellEventArgs)
@@ -92,6 +71,8 @@ Public Class EntryGrid
     ''' typed.
     ''' </summary>
     Private Sub RemoveUntypedRow()
+        Dim Column As Integer = CurrentCellAddress.X
+
         If IsCurrentCellInEditMode OrElse Not Untyped() Then Exit Sub
         If ContainsFocus AndAlso CurrentRow IsNot Nothing AndAlso CurrentRow.DataBoundItem IsNot Nothing Then
             If CType(CurrentRow.DataBoundItem, DataRowView).Row Is AddedRow Then Exit Sub
@@ -99,6 +80,8 @@ Public Class EntryGrid
 
         AddedRow.Delete()
         AddedRow = Nothing
+        ' Mono drops the current cell when the row above it goes.
+        If CurrentCell Is Nothing AndAlso Column >= 0 Then CurrentCell = Rows(NewRowIndex).Cells(Column)
     End Sub
 
     ''' <summary>
