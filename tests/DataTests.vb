@@ -42,6 +42,26 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub SaveRightAfterTypingHoldsOnlyTheTypedRow()
+        UI.Run("1", UnitTests.Loads,
+            Sub(Ui)
+                Dim DataFile As String = Path.GetTempFileName()
+                Dim Grid As DataGridView = Ui.Form.dgvExperiments
+                Dim Saved As New DataSet
+
+                Ui.Click(Grid, Grid.NewRowIndex, 0)
+                Ui.Type(Grid, "Baseline", Keys.Tab)
+                Ui.Type(Grid, "day one", Keys.Tab)
+                Assert.True(Ui.PrivateMember("SaveFile", DataFile))
+
+                Saved.ReadXml(DataFile)
+                Assert.Equal({"Baseline|day one"}, Saved.Tables("Experiments").Rows.Cast(Of DataRow).Select(Function(Row) Row("Experiment_Name") & "|" & Row("Notes")))
+                Assert.Equal({"Baseline"}, Listed(Ui.Form.lstExperiments))
+                File.Delete(DataFile)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefusedUnitIdIsShownOnceAndItsCellStaysOpen()
         UI.Run("1", UnitTests.Loads,
             Sub(Ui)
