@@ -13,6 +13,21 @@ Public Class RunTests
         Return Ui.Form.dtData.Rows.Cast(Of DataRow).Select(Function(Row) CStr(Row.GetParentRow("SubjectsData")("Subject_Name") & " " & Row("Trial"))).ToArray()
     End Function
 
+    ''' <summary>
+    ''' One subject and one experiment, in a Fully Automatic run that measures in Stable mode.
+    ''' </summary>
+    Private Shared Sub StableAutomaticRun(ByVal Ui As UI, ByVal Immediate As Boolean)
+        Ui.AddSubject("Rat1", "A", 1)
+        Ui.AddExperiment("Baseline")
+        Ui.ShowTab(Ui.Form.tabSetup)
+        Ui.Form.optMeasurementStable.Checked = True
+        Ui.Form.numSampleTimeout.Value = 5
+        Ui.Form.optModeAuto.Checked = True
+        Ui.Form.numInterTrialnterval.Value = 1
+        Ui.Form.chkImmediateRetry.Checked = Immediate
+        Ui.ShowTab(Ui.Form.tabExecute)
+    End Sub
+
     Private Shared Sub AssertControlsBack(ByVal Ui As UI)
         Assert.True(Ui.Form.cmdStart.Enabled And Ui.Form.mnuFile.Enabled And Ui.Form.mnuOptionsSerialPort.Enabled)
         Assert.False(Ui.Form.cmdStop.Enabled)
@@ -77,16 +92,8 @@ Public Class RunTests
             UI.Run("1", Loads,
                 Sub(Ui)
                     Dim Countdown As Boolean = False
-                    Ui.AddSubject("Rat1", "A", 1)
-                    Ui.AddExperiment("Baseline")
-                    Ui.ShowTab(Ui.Form.tabSetup)
-                    Ui.Form.optMeasurementStable.Checked = True
-                    Ui.Form.numSampleTimeout.Value = 5
-                    Ui.Form.optModeAuto.Checked = True
+                    StableAutomaticRun(Ui, Immediate)
                     Ui.Form.numAutoTrials.Value = 1
-                    Ui.Form.numInterTrialnterval.Value = 1
-                    Ui.Form.chkImmediateRetry.Checked = Immediate
-                    Ui.ShowTab(Ui.Form.tabExecute)
 
                     Ui.Form.cmdStart.PerformClick()
                     Assert.True(UI.WaitFor(Function()
@@ -106,15 +113,7 @@ Public Class RunTests
         For Each Immediate As Boolean In {True, False}
             UI.Run("1", {"40,60", "60,40"},
                 Sub(Ui)
-                    Ui.AddSubject("Rat1", "A", 1)
-                    Ui.AddExperiment("Baseline")
-                    Ui.ShowTab(Ui.Form.tabSetup)
-                    Ui.Form.optMeasurementStable.Checked = True
-                    Ui.Form.numSampleTimeout.Value = 5
-                    Ui.Form.optModeAuto.Checked = True
-                    Ui.Form.numInterTrialnterval.Value = 1
-                    Ui.Form.chkImmediateRetry.Checked = Immediate
-                    Ui.ShowTab(Ui.Form.tabExecute)
+                    StableAutomaticRun(Ui, Immediate)
 
                     Ui.Form.cmdStart.PerformClick()
                     Ui.Form.cmdStop.PerformClick()
