@@ -356,8 +356,9 @@ Partial Public Class MainForm
             Case OperatingModeType.FullyAutomatic
                 State = 100
 
-                timerInterval.Enabled = False
+                ' TimeRemaining turns timerInterval on, so the timer is stopped after it.
                 TimeRemaining = 0
+                timerInterval.Enabled = False
 
                 lblExperimentStatus2.Text = ""
                 lblExperimentStatus3.Text = ""

@@ -144,6 +144,7 @@ Public Class RunTests
                 Ui.Form.cmdStop.PerformClick()
                 Assert.Equal("Experiment Stopped", Ui.Shown.Last())
                 AssertControlsBack(Ui)
+                Assert.False(Ui.Form.timerInterval.Enabled)
                 UI.Pause(2)
                 Assert.Equal(1, Ui.Form.dtData.Rows.Count)
                 Ui.ShowTab(Ui.Form.tabSetup)
