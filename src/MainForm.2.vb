@@ -303,6 +303,8 @@ Partial Public Class MainForm
         End If
 
         lstSubjects.SelectedIndex = 0
+        ' The first subject also needs a unit, as GetMeasurement does.
+        If txtGetUnit.Text.Length = 0 Then Exit Sub
 
         Iteration = 0
 

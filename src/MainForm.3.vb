@@ -167,8 +167,8 @@ Partial Public Class MainForm
 		' A reading is counted only if its subject, experiment and unit all match the current
 		' selection.
 		If newMeasurement.Animal <> lstSubjects.SelectedValue _
-			Or newMeasurement.Experiment <> lstExperiments.SelectedValue _
-			Or newMeasurement.Unit <> CInt(txtGetUnit.Text) Then
+			OrElse newMeasurement.Experiment <> lstExperiments.SelectedValue _
+			OrElse newMeasurement.Unit <> CInt(txtGetUnit.Text) Then
 			' not what we were expecting
 			' it is from the wrong subject, experiment or unit
 			' we will ignore it
@@ -198,6 +198,8 @@ Partial Public Class MainForm
 						Else
 							' get ready to begin on next subject
 							lstSubjects.SelectedIndex = lstSubjects.SelectedIndex + 1
+							' A subject without a unit cannot be measured, so the run stops there.
+							If txtGetUnit.Text.Length = 0 Then StopExperiment(False) : Exit Sub
 							' get rid of the measurement we just got
 							If Not GetMeasurement(True) Then GetMeasurement(True)
 						End If
@@ -223,6 +225,8 @@ Partial Public Class MainForm
 						Else
 							' get ready to begin on next subject
 							lstSubjects.SelectedIndex = lstSubjects.SelectedIndex + 1
+							' A subject without a unit cannot be measured, so the run stops there.
+							If txtGetUnit.Text.Length = 0 Then StopExperiment(False) : Exit Sub
 							' get rid of the measurement we just got
 							If Not GetMeasurement(True) Then GetMeasurement(True)
 						End If

@@ -153,7 +153,28 @@ Public Class RunTests
     End Sub
 
     <Fact>
-    Public Sub StartWithoutSubjectOrExperimentDoesNothing()
+    Public Sub RunStopsAtASubjectWithoutUnit()
+        UI.Run("1", UnitTests.Loads,
+            Sub(Ui)
+                Ui.AddSubject("Rat1", "A", 1)
+                Ui.Form.dtSubjects.Rows.Add(Nothing, "Rat2", DBNull.Value, "", "B")
+                Ui.AddExperiment("Baseline")
+                Ui.ShowTab(Ui.Form.tabSetup)
+                Ui.Form.optModeAuto.Checked = True
+                Ui.Form.numAutoTrials.Value = 1
+                Ui.ShowTab(Ui.Form.tabExecute)
+
+                Ui.Form.cmdStart.PerformClick()
+                Assert.True(UI.WaitFor(Function() Ui.Shown.Contains("Experiment Stopped")))
+
+                Assert.Equal({"Place subject 'Rat1' in Unit 1", "Experiment Stopped"}, Ui.Shown)
+                Assert.Equal({"Rat1 1"}, Trials(Ui))
+                AssertControlsBack(Ui)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutSubjectExperimentOrUnitDoesNothing()
         UI.Run("1", UnitTests.Loads,
             Sub(Ui)
                 Ui.ShowTab(Ui.Form.tabSetup)
@@ -161,7 +182,9 @@ Public Class RunTests
                 Ui.ShowTab(Ui.Form.tabExecute)
 
                 Ui.Form.cmdStart.PerformClick()
-                Ui.AddSubject("Rat1", "A", 1)
+                Ui.Form.dtSubjects.Rows.Add(Nothing, "Rat1", DBNull.Value, "", "A")
+                Ui.Form.cmdStart.PerformClick()
+                Ui.AddExperiment("Baseline")
                 Ui.Form.cmdStart.PerformClick()
                 UI.Pause(0.3)
 

@@ -104,6 +104,14 @@ Public Class UnitTests
                              {Ui.Cell(Stat, 0, Ui.Form.colStatCount), Ui.Cell(Stat, 0, Ui.Form.colStatLeftAvg),
                               Ui.Cell(Stat, 0, Ui.Form.colStatLeftSD), Ui.Cell(Stat, 0, Ui.Form.colStatRightAvg),
                               Ui.Cell(Stat, 0, Ui.Form.colStatRightSD)})
+
+                ' A subject without a unit chosen while the reading is under way.
+                Ui.Form.dtSubjects.Rows.Add(Nothing, "Rat2", DBNull.Value, "", "B")
+                Ui.Form.cmdGetMeasurement.PerformClick()
+                Ui.Form.lstSubjects.SelectedIndex = 1
+                Assert.True(UI.WaitFor(Function() Ui.Form.dtData.Rows.Count = 3))
+                UI.Pause(0.2)
+                Assert.Equal("Rat1", Ui.Form.dtData.Rows(2).GetParentRow("SubjectsData")("Subject_Name"))
             End Sub)
     End Sub
 
