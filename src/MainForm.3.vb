@@ -405,8 +405,16 @@ Partial Public Class MainForm
 		fileStream = New FileStream(Filename, FileMode.Open, FileAccess.Read)
 		streamReader = New StreamReader(fileStream)
 
-		' An import replaces the whole subject list.
-		dtSubjects.Clear()
+		' An import replaces the whole subject list. While measurements hold its subjects, the
+		' list is kept and nothing is imported.
+		Try
+			dtSubjects.Clear()
+		Catch ex As Exception
+			MessageBox.Show(ex.Message, "Error in Importing", MessageBoxButtons.OK, MessageBoxIcon.Error)
+			streamReader.Close()
+			fileStream.Close()
+			Exit Sub
+		End Try
 
 		Do Until streamReader.EndOfStream
 			line = streamReader.ReadLine
@@ -423,14 +431,22 @@ Partial Public Class MainForm
 			If liPos > 0 Then
 				drSubject.Item(dcolSubjectName) = _
 					Mid(line, 1, liPos).Trim(vbTab)
-				line = line.Substring(liPos).TrimStart(vbTab)
+				' Only the one tab after the name is dropped, so an empty group stays empty.
+				line = Mid(line, liPos + 2)
 
 				' group name
 				liPos = line.IndexOf(vbTab)
+				' With no tab, the rest of the line is the group.
+				If liPos < 0 Then liPos = line.Length
 				If liPos <= 0 Then
 					' empty cell for group name
 					' go to next subject line
-					dtSubjects.Rows.Add(drSubject)
+					Try
+						dtSubjects.Rows.Add(drSubject)
+					Catch ex As Exception
+						MessageBox.Show(ex.Message, "Invalid Entry", MessageBoxButtons.OK, MessageBoxIcon.Error)
+						Exit Do
+					End Try
 					Continue Do
 				Else
 					drSubject.Item(dcolSubjectGroup) = _

@@ -97,20 +97,27 @@ Public Class DataTests
         UI.Run("3", UnitTests.Loads,
             Sub(Ui)
                 Dim List As String = Path.GetTempFileName()
-                File.WriteAllLines(List, {"Rat1" & vbTab & "A" & vbTab & "3" & vbTab & "left hind", "Rat2" & vbTab & "B" & vbTab & "5" & vbTab & "right"})
+                Dim Imported As String() = {"Rat1|A|3|left hind", "Rat2|B|5|right", "Rat3|C|1|", "Rat4||1|"}
+                File.WriteAllLines(List, {"Rat1" & vbTab & "A" & vbTab & "3" & vbTab & "left hind", "Rat2" & vbTab & "B" & vbTab & "5" & vbTab & "right", "Rat3" & vbTab & "C", "Rat4"})
                 Ui.AddSubject("Old", "X", 1)
                 Ui.AddExperiment("Baseline")
 
                 Ui.PrivateMember("ImportSubjectList", List)
-                Assert.Equal({"Rat1|A|3|left hind", "Rat2|B|5|right"}, Subjects(Ui))
+                Assert.Equal(Imported, Subjects(Ui))
                 Ui.PrivateMember("ExportSubjectList", List)
                 Ui.Form.dtSubjects.Clear()
                 Ui.PrivateMember("ImportSubjectList", List)
 
-                Assert.Equal({"Rat1|A|3|left hind", "Rat2|B|5|right"}, Subjects(Ui))
+                Assert.Equal(Imported, Subjects(Ui))
                 Ui.ShowTab(Ui.Form.tabExecute)
                 Assert.True(Ui.Measure(Function() Ui.Form.dtData.Rows.Count = 1))
                 Assert.Equal("Rat1", Ui.Form.dtData.Rows(0).GetParentRow("SubjectsData")("Subject_Name"))
+
+                ' Subjects that hold a measurement are not replaced.
+                Ui.PrivateMember("ImportSubjectList", List)
+                Assert.Single(Ui.Shown)
+                Assert.Equal(Imported, Subjects(Ui))
+                Assert.Equal(1, Ui.Form.dtData.Rows.Count)
                 File.Delete(List)
             End Sub)
     End Sub
