@@ -533,11 +533,15 @@ Partial Public Class MainForm
 
         If MeasurementMethod = MeasurementMethodType.Streaming Then
             intBytesRead = Reader.Read(buf, 0, intBytesToRead)
-            strRead = New String(buf)
+            ' A line that the last read cut off is completed by this one.
+            strRead = strRawLineStart & New String(buf, 0, intBytesRead)
 
             ' Only carriage returns split lines. Fragments of one character, or without a comma,
-            ' are not raw samples and are skipped.
+            ' are not raw samples and are skipped. The last fragment has no carriage return yet:
+            ' it is kept for the next read.
             strLines = strRead.Split(New Char() {Chr(13)})
+            strRawLineStart = strLines(strLines.Length - 1)
+            strLines(strLines.Length - 1) = ""
 
             For Each strLine In strLines
                 If strLine.Length > 1 And strLine.IndexOf(",") > -1 Then
@@ -545,18 +549,20 @@ Partial Public Class MainForm
                 End If
             Next
 
-            ' New samples are staged in RawBuffer and moved to RawData only while no one else
-            ' holds boolRawDataInUse. If the flag is set, they stay staged until the next event.
-            If boolRawDataInUse = False Then
-                boolRawDataInUse = True
+            ' New samples are staged in RawBuffer and moved to RawData under the lock that
+            ' Measurement_Tick also takes, so the two threads never use RawData at once.
+            SyncLock RawData
+                If boolRawDataInUse = False Then
+                    boolRawDataInUse = True
 
-                ' Count is read once at loop start, so this moves exactly the samples staged so
-                ' far.
-                For i = 1 To RawBuffer.Count
-                    RawData.Enqueue(RawBuffer.Dequeue)
-                Next
-                boolRawDataInUse = False
-            End If
+                    ' Count is read once at loop start, so this moves exactly the samples staged
+                    ' so far.
+                    For i = 1 To RawBuffer.Count
+                        RawData.Enqueue(RawBuffer.Dequeue)
+                    Next
+                    boolRawDataInUse = False
+                End If
+            End SyncLock
         End If
 
     End Sub

@@ -108,23 +108,26 @@ Partial Public Class MainForm
 			Dim iRawCount As Integer
 			Dim irawdata As InCapRaw
 
-			If boolRawDataInUse = False And RawData.Count > 0 Then
-				' The count is taken once, so readings queued during the loop wait for the next
-				' tick. The in-use flag keeps two passes from dequeuing at once.
-				iNumRaw = RawData.Count
-				boolRawDataInUse = True
+			' The serial port's thread takes the same lock to add readings to RawData.
+			SyncLock RawData
+				If boolRawDataInUse = False And RawData.Count > 0 Then
+					' The count is taken once, so readings queued during the loop wait for the
+					' next tick. The in-use flag keeps two passes from dequeuing at once.
+					iNumRaw = RawData.Count
+					boolRawDataInUse = True
 
-				For iRawCount = 1 To iNumRaw
-					irawdata = RawData.Dequeue
-					AddRaw(irawdata)
-					slblStatus.Text = "Stream Received - Left: " & irawdata.Left & ", Right: " & irawdata.Right
-				Next
+					For iRawCount = 1 To iNumRaw
+						irawdata = RawData.Dequeue
+						AddRaw(irawdata)
+						slblStatus.Text = "Stream Received - Left: " & irawdata.Left & ", Right: " & irawdata.Right
+					Next
 
-				' The file is saved once per batch rather than once per reading.
-				If strFilename.Length > 0 Then SaveFile(strFilename)
+					' The file is saved once per batch rather than once per reading.
+					If strFilename.Length > 0 Then SaveFile(strFilename)
 
-				boolRawDataInUse = False
-			End If
+					boolRawDataInUse = False
+				End If
+			End SyncLock
 
 		End If ' measurement method
 

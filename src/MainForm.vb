@@ -9,6 +9,10 @@ Partial Public Class MainForm
     ''' </summary>
     Private RawData As New Queue(Of InCapRaw)
     Private RawBuffer As New Queue(Of InCapRaw)
+    ''' <summary>
+    ''' The start of a streamed line whose carriage return has not been read yet.
+    ''' </summary>
+    Private strRawLineStart As String = ""
     Private boolRawDataInUse As Boolean = False
     Private MeasurementMethod As MeasurementMethodType
     Private OperatingMode As OperatingModeType

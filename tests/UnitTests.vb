@@ -167,6 +167,14 @@ Public Class UnitTests
                 Assert.Equal(Enumerable.Range(1, 10).Select(Function(Sample) CStr(Sample)),
                              Ui.Form.dgvViewRaw.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CStr(Row.Cells(Ui.Form.colRawSample.Index).Value)))
                 Assert.Equal("62.00", Ui.Cell(Ui.Form.dgvViewRaw, 4, Ui.Form.colRawLeft))
+
+                ' The line hands over a line in two pieces, each in a read of its own.
+                Dim Send As Action(Of String) = Sub(Text) Ui.Form.SerialPort.GetType().GetMethod("Receive", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ui.Form.SerialPort, {Text})
+                Send("50.00,48.00" & vbCrLf & "51.00,4")
+                UI.Pause(0.2)
+                Send("7.50" & vbCrLf & "52.00,47.00" & vbCrLf)
+                Assert.True(UI.WaitFor(Function() Ui.Form.dtRaw.Rows.Count = 13))
+                Assert.Equal({"51.00", "47.50"}, {Ui.Cell(Ui.Form.dgvViewRaw, 11, Ui.Form.colRawLeft), Ui.Cell(Ui.Form.dgvViewRaw, 11, Ui.Form.colRawRight)})
             End Sub)
     End Sub
 
