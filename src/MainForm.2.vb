@@ -250,39 +250,43 @@ Partial Public Class MainForm
         Dim Row As DataGridViewRow
 
         strOut = ""
-        For Each Col In Grid.Columns
-            If Col.Visible = True Then
-                ' Every field, including the last, is followed by the delimiter, so each line ends
-                ' with one, for example "a,b,".
-                strOut &= Col.HeaderCell.Value.ToString & Delimiter
-            End If
-        Next
-
-        objwriter.WriteLine(strOut)
-
-        For Each Row In Grid.Rows
-            strOut = ""
+        ' The writer and the file are closed even when building a line fails.
+        Try
             For Each Col In Grid.Columns
-                ' Delimiter characters are removed from values, not quoted. With a comma
-                ' delimiter, "1,5" is written as "15". DBNull is written as an empty field.
+                ' Image columns hold no value to write, so they have no header either.
                 If Col.Visible = True And Col.CellType.Name <> "DataGridViewImageCell" Then
-                    strOut &= Replace(IIf(Row.Cells(Col.Name).Value Is DBNull.Value, "", Row.Cells(Col.Name).Value.ToString), Delimiter, "") & Delimiter
+                    ' Every field, including the last, is followed by the delimiter, so each line
+                    ' ends with one, for example "a,b,".
+                    strOut &= Col.HeaderCell.Value.ToString & Delimiter
                 End If
             Next
 
-            ' A write failure stops the export at that row, and lines already written stay in the
-            ' file.
-            Try
-                objwriter.WriteLine(strOut)
-            Catch Ex As Exception
-                MessageBox.Show("Couldn't export table:" & vbCrLf & Ex.Message, "Error in Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit For
-            End Try
+            objwriter.WriteLine(strOut)
 
-        Next
+            For Each Row In Grid.Rows
+                strOut = ""
+                For Each Col In Grid.Columns
+                    ' Delimiter characters are removed from values, not quoted. With a comma
+                    ' delimiter, "1,5" is written as "15". DBNull is written as an empty field.
+                    If Col.Visible = True And Col.CellType.Name <> "DataGridViewImageCell" Then
+                        strOut &= Replace(IIf(Row.Cells(Col.Name).Value Is DBNull.Value, "", Row.Cells(Col.Name).Value.ToString), Delimiter, "") & Delimiter
+                    End If
+                Next
 
-        objwriter.Close()
-        objStream.Close()
+                ' A write failure stops the export at that row, and lines already written stay in
+                ' the file.
+                Try
+                    objwriter.WriteLine(strOut)
+                Catch Ex As Exception
+                    MessageBox.Show("Couldn't export table:" & vbCrLf & Ex.Message, "Error in Exporting", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit For
+                End Try
+
+            Next
+        Finally
+            objwriter.Close()
+            objStream.Close()
+        End Try
 
         objStream = Nothing
         objwriter = Nothing
