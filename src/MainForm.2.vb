@@ -527,7 +527,8 @@ Partial Public Class MainForm
 
                 ' The "@" is at position 0, so a match anywhere after it is enough.
                 If strRead.IndexOf("UNSTABLE") > 0 Then
-                    slblStatus.Text = "Unstable reading on " & SerialPort.PortName
+                    ' The status bar belongs to the form's thread, which sets it.
+                    Invoke(New MethodInvoker(Sub() slblStatus.Text = "Unstable reading on " & SerialPort.PortName))
                     boolUnstable = True
                 End If
             Else
