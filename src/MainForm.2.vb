@@ -606,12 +606,14 @@ Partial Public Class MainForm
         End With
 
         ' A row that breaks a table constraint, such as a missing parent subject or experiment, is
-        ' dropped without notice. The grid and statistics are then left unchanged.
+        ' dropped with a message. The grid and statistics are then left unchanged.
         Try
             dtData.LoadDataRow(Row.ItemArray, LoadOption.OverwriteChanges)
         Catch Ex As System.Data.InvalidConstraintException
+            MessageBox.Show("Could not add measurement:" & vbCrLf & Ex.Message, "Error Adding Measurement", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Catch Ex As Exception
+            MessageBox.Show("Could not add measurement:" & vbCrLf & Ex.Message, "Error Adding Measurement", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
