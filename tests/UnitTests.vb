@@ -168,7 +168,7 @@ Public Class UnitTests
                              Ui.Form.dgvViewRaw.Rows.Cast(Of DataGridViewRow).Select(Function(Row) CStr(Row.Cells(Ui.Form.colRawSample.Index).Value)))
                 Assert.Equal("62.00", Ui.Cell(Ui.Form.dgvViewRaw, 4, Ui.Form.colRawLeft))
 
-                ' The line hands over a line in two pieces, each in a read of its own.
+                ' The serial line hands over a streamed line in two pieces, each read on its own.
                 Dim Send As Action(Of String) = Sub(Text) Ui.Form.SerialPort.GetType().GetMethod("Receive", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ui.Form.SerialPort, {Text})
                 Send("50.00,48.00" & vbCrLf & "51.00,4")
                 UI.Pause(0.2)
