@@ -78,7 +78,7 @@ Partial Class MainForm
     Friend WithEvents grpAutomatic As System.Windows.Forms.GroupBox
     Friend WithEvents lblInterTrialLabel As System.Windows.Forms.Label
     Friend WithEvents lblAutoTrialsLabel As System.Windows.Forms.Label
-    Friend WithEvents numInterTrialnterval As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numInterTrialInterval As System.Windows.Forms.NumericUpDown
     Friend WithEvents numAutoTrials As System.Windows.Forms.NumericUpDown
     Friend WithEvents grpInteractive As System.Windows.Forms.GroupBox
     Friend WithEvents lblInteractiveTrialsLabel As System.Windows.Forms.Label

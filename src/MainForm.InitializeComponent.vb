@@ -96,7 +96,7 @@ Partial Class MainForm
         Me.chkImmediateRetry = New System.Windows.Forms.CheckBox
         Me.lblInterTrialLabel = New System.Windows.Forms.Label
         Me.lblAutoTrialsLabel = New System.Windows.Forms.Label
-        Me.numInterTrialnterval = New System.Windows.Forms.NumericUpDown
+        Me.numInterTrialInterval = New System.Windows.Forms.NumericUpDown
         Me.numAutoTrials = New System.Windows.Forms.NumericUpDown
         Me.grpInteractive = New System.Windows.Forms.GroupBox
         Me.lblInteractiveTrialsLabel = New System.Windows.Forms.Label
@@ -183,7 +183,7 @@ Partial Class MainForm
         CType(Me.numStableTime, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.numStableThreshold, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpAutomatic.SuspendLayout()
-        CType(Me.numInterTrialnterval, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.numInterTrialInterval, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.numAutoTrials, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpInteractive.SuspendLayout()
         CType(Me.numInteractiveTrials, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -885,7 +885,7 @@ Partial Class MainForm
         Me.grpAutomatic.Controls.Add(Me.chkImmediateRetry)
         Me.grpAutomatic.Controls.Add(Me.lblInterTrialLabel)
         Me.grpAutomatic.Controls.Add(Me.lblAutoTrialsLabel)
-        Me.grpAutomatic.Controls.Add(Me.numInterTrialnterval)
+        Me.grpAutomatic.Controls.Add(Me.numInterTrialInterval)
         Me.grpAutomatic.Controls.Add(Me.numAutoTrials)
         Me.grpAutomatic.Location = New System.Drawing.Point(335, 196)
         Me.grpAutomatic.Name = "grpAutomatic"
@@ -928,15 +928,15 @@ Partial Class MainForm
         Me.ttHelp.SetToolTip(Me.lblAutoTrialsLabel, "Trials: The number of measurements taken from each subject for the selected exper" & _
                 "iment")
         '
-        'numInterTrialnterval
+        'numInterTrialInterval
         '
-        Me.numInterTrialnterval.Location = New System.Drawing.Point(126, 45)
-        Me.numInterTrialnterval.Maximum = New Decimal(New Integer() {300, 0, 0, 0})
-        Me.numInterTrialnterval.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
-        Me.numInterTrialnterval.Name = "numInterTrialnterval"
-        Me.numInterTrialnterval.Size = New System.Drawing.Size(58, 20)
-        Me.numInterTrialnterval.TabIndex = 0
-        Me.numInterTrialnterval.Value = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.numInterTrialInterval.Location = New System.Drawing.Point(126, 45)
+        Me.numInterTrialInterval.Maximum = New Decimal(New Integer() {300, 0, 0, 0})
+        Me.numInterTrialInterval.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.numInterTrialInterval.Name = "numInterTrialInterval"
+        Me.numInterTrialInterval.Size = New System.Drawing.Size(58, 20)
+        Me.numInterTrialInterval.TabIndex = 0
+        Me.numInterTrialInterval.Value = New Decimal(New Integer() {10, 0, 0, 0})
         '
         'numAutoTrials
         '
@@ -1592,7 +1592,7 @@ Partial Class MainForm
         CType(Me.numStableThreshold, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpAutomatic.ResumeLayout(False)
         Me.grpAutomatic.PerformLayout()
-        CType(Me.numInterTrialnterval, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.numInterTrialInterval, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.numAutoTrials, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpInteractive.ResumeLayout(False)
         Me.grpInteractive.PerformLayout()

@@ -238,7 +238,7 @@ Partial Public Class MainForm
 						State = 101
 					Else
 						' start inter trial interval timer
-						TimeRemaining = Convert.ToInt32(numInterTrialnterval.Value)
+						TimeRemaining = Convert.ToInt32(numInterTrialInterval.Value)
 						State = 102
 					End If
 				End If ' state = 101
@@ -261,7 +261,7 @@ Partial Public Class MainForm
 				State = 101
 			Else
 				' We'll try again after the time specified - user interval
-				TimeRemaining = Convert.ToInt32(numInterTrialnterval.Value)
+				TimeRemaining = Convert.ToInt32(numInterTrialInterval.Value)
 				State = 102
 			End If
 		End If

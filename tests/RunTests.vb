@@ -23,7 +23,7 @@ Public Class RunTests
         Ui.Form.optMeasurementStable.Checked = True
         Ui.Form.numSampleTimeout.Value = 5
         Ui.Form.optModeAuto.Checked = True
-        Ui.Form.numInterTrialnterval.Value = 1
+        Ui.Form.numInterTrialInterval.Value = 1
         Ui.Form.chkImmediateRetry.Checked = Immediate
         Ui.ShowTab(Ui.Form.tabExecute)
     End Sub
@@ -67,7 +67,7 @@ Public Class RunTests
                 Ui.ShowTab(Ui.Form.tabSetup)
                 Ui.Form.optModeAuto.Checked = True
                 Ui.Form.numAutoTrials.Value = 2
-                Ui.Form.numInterTrialnterval.Value = 1
+                Ui.Form.numInterTrialInterval.Value = 1
                 Ui.ShowTab(Ui.Form.tabExecute)
 
                 Ui.Form.cmdStart.PerformClick()
@@ -133,7 +133,7 @@ Public Class RunTests
                 TwoSubjects(Ui)
                 Ui.ShowTab(Ui.Form.tabSetup)
                 Ui.Form.optModeAuto.Checked = True
-                Ui.Form.numInterTrialnterval.Value = 1
+                Ui.Form.numInterTrialInterval.Value = 1
                 Ui.ShowTab(Ui.Form.tabExecute)
                 Ui.Form.cmdStart.PerformClick()
                 Assert.True(UI.WaitFor(Function() Ui.Form.dtData.Rows.Count = 1))
