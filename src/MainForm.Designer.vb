@@ -115,7 +115,7 @@ Partial Class MainForm
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents dtRaw As System.Data.DataTable
-    Friend WithEvents dcRawID As System.Data.DataColumn
+    Friend WithEvents dcolRawID As System.Data.DataColumn
     Friend WithEvents dcolRawSubjectID As System.Data.DataColumn
     Friend WithEvents dcolRawExperimentID As System.Data.DataColumn
     Friend WithEvents dcolRawLeft As System.Data.DataColumn
@@ -134,7 +134,7 @@ Partial Class MainForm
     Friend WithEvents tsbImportSubjects As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbExportSubjects As System.Windows.Forms.ToolStripButton
     Friend WithEvents colSubjectName As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents Group As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colSubjectGroup As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colSubjectUnitID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colSubjectNotes As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dcolSubjectGroup As System.Data.DataColumn

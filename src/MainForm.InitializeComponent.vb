@@ -41,7 +41,7 @@ Partial Class MainForm
         Me.tsbExportSubjects = New System.Windows.Forms.ToolStripButton
         Me.dgvSubjects = New EntryGrid
         Me.colSubjectName = New System.Windows.Forms.DataGridViewTextBoxColumn
-        Me.Group = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.colSubjectGroup = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colSubjectUnitID = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colSubjectNotes = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.dsetMain = New System.Data.DataSet
@@ -65,7 +65,7 @@ Partial Class MainForm
         Me.dcolDataDatetime = New System.Data.DataColumn
         Me.dcolDataUnitID = New System.Data.DataColumn
         Me.dtRaw = New System.Data.DataTable
-        Me.dcRawID = New System.Data.DataColumn
+        Me.dcolRawID = New System.Data.DataColumn
         Me.dcolRawSubjectID = New System.Data.DataColumn
         Me.dcolRawExperimentID = New System.Data.DataColumn
         Me.dcolRawLeft = New System.Data.DataColumn
@@ -427,7 +427,7 @@ Partial Class MainForm
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.dgvSubjects.AutoGenerateColumns = False
         Me.dgvSubjects.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvSubjects.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSubjectName, Me.Group, Me.colSubjectUnitID, Me.colSubjectNotes})
+        Me.dgvSubjects.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSubjectName, Me.colSubjectGroup, Me.colSubjectUnitID, Me.colSubjectNotes})
         Me.dgvSubjects.Location = New System.Drawing.Point(3, 44)
         Me.dgvSubjects.MultiSelect = False
         Me.dgvSubjects.Name = "dgvSubjects"
@@ -441,11 +441,11 @@ Partial Class MainForm
         Me.colSubjectName.HeaderText = "Subject Name"
         Me.colSubjectName.Name = "colSubjectName"
         '
-        'Group
+        'colSubjectGroup
         '
-        Me.Group.DataPropertyName = "Group"
-        Me.Group.HeaderText = "Group"
-        Me.Group.Name = "Group"
+        Me.colSubjectGroup.DataPropertyName = "Group"
+        Me.colSubjectGroup.HeaderText = "Group"
+        Me.colSubjectGroup.Name = "colSubjectGroup"
         '
         'colSubjectUnitID
         '
@@ -576,19 +576,19 @@ Partial Class MainForm
         '
         'dtRaw
         '
-        Me.dtRaw.Columns.AddRange(New System.Data.DataColumn() {Me.dcRawID, Me.dcolRawSubjectID, Me.dcolRawExperimentID, Me.dcolRawLeft, Me.dcolRawRight, Me.dcolRawDatetime, Me.dcolRawSample})
+        Me.dtRaw.Columns.AddRange(New System.Data.DataColumn() {Me.dcolRawID, Me.dcolRawSubjectID, Me.dcolRawExperimentID, Me.dcolRawLeft, Me.dcolRawRight, Me.dcolRawDatetime, Me.dcolRawSample})
         Me.dtRaw.Constraints.AddRange(New System.Data.Constraint() {New System.Data.UniqueConstraint("Constraint1", New String() {"ID"}, True), New System.Data.ForeignKeyConstraint("SubjectsRaw", "Subjects", New String() {"Subject_ID"}, New String() {"Subject_ID"}, System.Data.AcceptRejectRule.None, System.Data.Rule.Cascade, System.Data.Rule.Cascade), New System.Data.ForeignKeyConstraint("ExperimentsRaw", "Experiments", New String() {"Experiment_ID"}, New String() {"Experiment_ID"}, System.Data.AcceptRejectRule.None, System.Data.Rule.Cascade, System.Data.Rule.Cascade)})
-        Me.dtRaw.PrimaryKey = New System.Data.DataColumn() {Me.dcRawID}
+        Me.dtRaw.PrimaryKey = New System.Data.DataColumn() {Me.dcolRawID}
         Me.dtRaw.TableName = "Raw"
         '
-        'dcRawID
+        'dcolRawID
         '
-        Me.dcRawID.AllowDBNull = False
-        Me.dcRawID.AutoIncrement = True
-        Me.dcRawID.AutoIncrementSeed = 1
-        Me.dcRawID.ColumnName = "ID"
-        Me.dcRawID.DataType = GetType(Short)
-        Me.dcRawID.ReadOnly = True
+        Me.dcolRawID.AllowDBNull = False
+        Me.dcolRawID.AutoIncrement = True
+        Me.dcolRawID.AutoIncrementSeed = 1
+        Me.dcolRawID.ColumnName = "ID"
+        Me.dcolRawID.DataType = GetType(Short)
+        Me.dcolRawID.ReadOnly = True
         '
         'dcolRawSubjectID
         '
