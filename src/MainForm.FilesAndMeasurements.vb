@@ -476,7 +476,7 @@ Partial Public Class MainForm
         Dim strLines As String()
         Dim strLine As String
         Dim i As Integer
-        Dim intJunk As Integer
+        Dim intFirstChar As Integer
 
         boolNewMeasurement = False
 
@@ -520,8 +520,8 @@ Partial Public Class MainForm
         ' Only in Stable mode, a 15-byte reply starting with "@" is a status message rather than a
         ' reading.
         If intBytesToRead = 15 And MeasurementMethod = MeasurementMethodType.Stable Then
-            intJunk = Reader.Peek()
-            If intJunk = 64 Then ' Peek found expected @ sign
+            intFirstChar = Reader.Peek()
+            If intFirstChar = 64 Then ' Peek found expected @ sign
                 intBytesRead = Reader.Read(buf, 0, intBytesToRead)
                 strRead = New String(buf)
 

@@ -18,7 +18,7 @@ Partial Public Class MainForm
 		Dim drSubject As DataRow
 		Dim SubjectID As Integer
 		Dim ExperimentID As Integer
-		Dim liSelected As Integer
+		Dim liHighestSample As Integer
 
 		Dim rowdata As New DataGridViewRow
 
@@ -30,15 +30,15 @@ Partial Public Class MainForm
 
 		drRaw = dtRaw.NewRow
 
-		liSelected = 0
+		liHighestSample = 0
 		For Each lrow As DataRow In dtRaw.Select("Subject_ID = '" & SubjectID & "' and Experiment_ID = '" & ExperimentID & "'")
-			If lrow(dcolRawSample) > liSelected Then liSelected = CInt(lrow(dcolRawSample))
+			If lrow(dcolRawSample) > liHighestSample Then liHighestSample = CInt(lrow(dcolRawSample))
 		Next
 
 		With drRaw
 			.Item(dcolRawExperimentID) = ExperimentID
 			.Item(dcolRawSubjectID) = SubjectID
-			.Item(dcolRawSample) = liSelected + 1
+			.Item(dcolRawSample) = liHighestSample + 1
 			.Item(dcolRawLeft) = Format(Raw.Left, "0.00")
 			.Item(dcolRawRight) = Format(Raw.Right, "0.00")
 			.Item(dcolRawDatetime) = Now
@@ -64,7 +64,7 @@ Partial Public Class MainForm
 			.Cells(colRawSubjectName.Index).Value = drSubject(dcolSubjectName)
 			.Cells(colRawGroup.Index).Value = drSubject(dcolSubjectGroup)
 			.Cells(colRawExperimentName.Index).Value = drExperiment(dcolExperimentName)
-			.Cells(colRawSample.Index).Value = liSelected + 1
+			.Cells(colRawSample.Index).Value = liHighestSample + 1
 			.Cells(colRawLeft.Index).Value = Format(Raw.Left, "0.00")
 			.Cells(colRawRight.Index).Value = Format(Raw.Right, "0.00")
 			.Cells(colRawDatetime.Index).Value = Now
@@ -282,7 +282,7 @@ Partial Public Class MainForm
 		Dim drData As DataRow
 		Dim SubjectID As Integer
 		Dim ExperimentID As Integer
-		Dim data As Double
+		Dim Mean As Double
 
 		dgvStat.Rows.Clear()
 
@@ -319,13 +319,13 @@ Partial Public Class MainForm
 					.Cells(colStatGroup.Index).Value = drSubject(dcolSubjectGroup)
 					.Cells(colStatExperiment.Index).Value = drExperiment(dcolExperimentName)
 
-					data = modGlobal.Average(L)
-					.Cells(colStatLeftAvg.Index).Value = Format(data, "0.00")
-					.Cells(colStatLeftSD.Index).Value = Format(modGlobal.StdDev(L, data), "0.00")
+					Mean = modGlobal.Average(L)
+					.Cells(colStatLeftAvg.Index).Value = Format(Mean, "0.00")
+					.Cells(colStatLeftSD.Index).Value = Format(modGlobal.StdDev(L, Mean), "0.00")
 
-					data = modGlobal.Average(R)
-					.Cells(colStatRightAvg.Index).Value = Format(data, "0.00")
-					.Cells(colStatRightSD.Index).Value = Format(modGlobal.StdDev(R, data), "0.00")
+					Mean = modGlobal.Average(R)
+					.Cells(colStatRightAvg.Index).Value = Format(Mean, "0.00")
+					.Cells(colStatRightSD.Index).Value = Format(modGlobal.StdDev(R, Mean), "0.00")
 				End With
 
 				dgvStat.Rows.Add(row)
@@ -693,7 +693,7 @@ Partial Public Class MainForm
 	''' In Deselecting, e.TabPage is the page being left. Outside states 0, 10 and 100 a sequence is
 	''' running, and the execute tab cannot be left.
 	''' </summary>
-	Private Sub Tab_Deselected(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles tabsMain.Deselecting
+	Private Sub Tab_Deselecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles tabsMain.Deselecting
 
 		' this handler has several functions:
 		' when the main tab control is changed, check to see if the new
