@@ -7,10 +7,6 @@ Imports System.Threading
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Property Windows Controls"
-
-#End Region
-
 #Region "Properties"
 
     ''' <summary>
@@ -467,7 +463,6 @@ Partial Public Class MainForm
     Private Sub SerialPort_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort.DataReceived
         Dim LastRead As Integer
 
-        Dim boolNewMeasurement As Boolean
         Dim intBytesToRead, intBytesRead As Integer
         Dim Reader As New IO.StreamReader(SerialPort.BaseStream)
         Dim buf(SerialPort.ReadBufferSize - 1) As Char
@@ -477,8 +472,6 @@ Partial Public Class MainForm
         Dim strLine As String
         Dim i As Integer
         Dim intFirstChar As Integer
-
-        boolNewMeasurement = False
 
         ' Polls every 10 ms until a full result record is buffered or the byte count is the same
         ' on two polls in a row. LastRead starts at 0, so an empty buffer ends the handler at
@@ -531,8 +524,6 @@ Partial Public Class MainForm
                     Invoke(New MethodInvoker(Sub() slblStatus.Text = "Unstable reading on " & SerialPort.PortName))
                     boolUnstable = True
                 End If
-            Else
-                boolNewMeasurement = True
             End If
         End If
 

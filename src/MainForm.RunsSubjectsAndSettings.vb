@@ -161,7 +161,6 @@ Partial Public Class MainForm
 		' decides what to do next based on future state
 
 		Dim itemLastSubject As Integer
-		Dim data(0) As Byte
 
 		itemLastSubject = lstSubjects.Items.Count - 1
 
@@ -520,7 +519,7 @@ Partial Public Class MainForm
 			' removed from values, and each line ends in a tab that the import trims off.
 			If Len(lrow.Cells(colSubjectName.Index).Value) <> 0 Then
 				For Each lcol As DataGridViewColumn In dgvSubjects.Columns
-					line += CStr(lrow.Cells(lcol.Index).Value.ToString.Replace(",", "")) & vbTab
+					line += lrow.Cells(lcol.Index).Value.ToString.Replace(",", "") & vbTab
 				Next
 				filestreamWriter.WriteLine(line)
 			End If

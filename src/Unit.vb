@@ -166,10 +166,8 @@ Public Class Unit
     Private Shared Function TransactCommand(ByVal strCommand As String, ByRef strReceived As String, Optional ByVal boolResponse As Boolean = True, Optional ByVal intTimeout As Integer = 150) As Integer
         Dim intReceived As Integer = 0
         Dim _SerialPort As IO.Ports.SerialPort = MainForm.SerialPort
-        Dim strPackets As String = ""
         Dim boolComplete As Boolean = False
         Dim arrPackets(_SerialPort.ReadBufferSize - 1) As Char
-        Dim intPacket As Integer = 0
 
         If Not _SerialPort.IsOpen() Then Return 0
         ' Not disposed, because disposing the reader would also close the port's stream.
@@ -221,7 +219,7 @@ Public Class Unit
 
     Private Shared Function IsOK(ByVal Received As String) As Boolean
         ' Exact, case-sensitive match against the trimmed reply.
-        IsOK = IIf(Received = "OK", True, False)
+        IsOK = (Received = "OK")
     End Function
 
 End Class
