@@ -227,7 +227,7 @@ Partial Public Class MainForm
                 Case 2
                     Delimiter = ";"
                 Case 3
-                    Delimiter = Chr(9)
+                    Delimiter = vbTab
             End Select
 
             ExportGrid(Grid, Dialog.FileName(), Delimiter)
@@ -535,7 +535,7 @@ Partial Public Class MainForm
             ' Only carriage returns split lines. Fragments of one character, or without a comma,
             ' are not raw samples and are skipped. The last fragment has no carriage return yet:
             ' it is kept for the next read.
-            strLines = strRead.Split(New Char() {Chr(13)})
+            strLines = strRead.Split(New Char() {ControlChars.Cr})
             strRawLineStart = strLines(strLines.Length - 1)
             strLines(strLines.Length - 1) = ""
 

@@ -4,7 +4,7 @@ Public Class Unit
         Dim strReceived As String = ""
         StartMeasurement = False
 
-        strCommand = "@" & Format(Address, "000") & " STRT " & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " STRT " & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             StartMeasurement = Unit.IsOK(strReceived)
             If StartMeasurement Then MainForm.slblStatus.Text = "Measurement Started on Unit " & Address
@@ -16,7 +16,7 @@ Public Class Unit
         Dim strReceived As String = ""
         GetVersion = ""
 
-        strCommand = "@" & Format(Address, "000") & " SVER" & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SVER" & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             ' Every "OK" in the reply is removed, not just a trailing one. Without a reply the
             ' result stays empty.
@@ -32,7 +32,7 @@ Public Class Unit
         Dim strReceived As String = ""
         SetDuration = False
 
-        strCommand = "@" & Format(Address, "000") & " SDUR " & Format(Duration, "000") & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SDUR " & Format(Duration, "000") & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             SetDuration = Unit.IsOK(strReceived)
             If SetDuration Then MainForm.slblStatus.Text = "Duration = " & Duration & " on Unit " & Address
@@ -44,7 +44,7 @@ Public Class Unit
         Dim strReceived As String = ""
         SetSubject = False
 
-        strCommand = "@" & Format(Address, "000") & " SANI " & Format(Animal, "000") & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SANI " & Format(Animal, "000") & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             SetSubject = Unit.IsOK(strReceived)
             If SetSubject Then MainForm.slblStatus.Text = "Animal = " & Animal & " on Unit " & Address
@@ -56,7 +56,7 @@ Public Class Unit
         Dim strReceived As String = ""
         SetExperiment = False
 
-        strCommand = "@" & Format(Address, "000") & " SEXP " & Format(Experiment, "000") & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SEXP " & Format(Experiment, "000") & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             SetExperiment = Unit.IsOK(strReceived)
             If SetExperiment Then MainForm.slblStatus.Text = "Experiment = " & Experiment & " on Unit " & Address
@@ -70,10 +70,10 @@ Public Class Unit
 
         ' Averaging needs two commands, and DSWS is sent only after STR- was acknowledged.
         If Mode = MeasurementMethodType.Averaging Then
-            strCommand = "@" & Format(Address, "000") & " STR-" & Chr(13) & Chr(10)
+            strCommand = "@" & Format(Address, "000") & " STR-" & vbCrLf
             If Unit.TransactCommand(strCommand, strReceived) > 0 Then
                 If Unit.IsOK(strReceived) Then
-                    strCommand = "@" & Format(Address, "000") & " DSWS" & Chr(13) & Chr(10)
+                    strCommand = "@" & Format(Address, "000") & " DSWS" & vbCrLf
                     If Unit.TransactCommand(strCommand, strReceived) > 0 Then
                         SetMode = Unit.IsOK(strReceived)
                     End If
@@ -81,7 +81,7 @@ Public Class Unit
             End If
         Else
             ' Every mode other than Stable sends STR+.
-            strCommand = "@" & Format(Address, "000") & IIf(Mode = MeasurementMethodType.Stable, " ESWS", " STR+") & Chr(13) & Chr(10)
+            strCommand = "@" & Format(Address, "000") & IIf(Mode = MeasurementMethodType.Stable, " ESWS", " STR+") & vbCrLf
             If Unit.TransactCommand(strCommand, strReceived) > 0 Then SetMode = Unit.IsOK(strReceived)
         End If
 
@@ -102,7 +102,7 @@ Public Class Unit
         Dim strReceived As String = ""
         SetThreshWeight = False
 
-        strCommand = "@" & Format(Address, "000") & " SSTH " & Format(Grams, "000") & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SSTH " & Format(Grams, "000") & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             SetThreshWeight = Unit.IsOK(strReceived)
             If SetThreshWeight Then MainForm.slblStatus.Text = "Stable Threshold = " & Grams & " grams on Unit " & Address
@@ -120,7 +120,7 @@ Public Class Unit
 
         SetStableTime = False
 
-        strCommand = "@" & Format(Address, "000") & " SNSS " & Format(intTime, "000") & Chr(13) & Chr(10)
+        strCommand = "@" & Format(Address, "000") & " SNSS " & Format(intTime, "000") & vbCrLf
         If Unit.TransactCommand(strCommand, strReceived) > 0 Then
             SetStableTime = Unit.IsOK(strReceived)
             ' The status bar shows the requested Time, not the clamped value that was sent.
@@ -189,7 +189,7 @@ Public Class Unit
                     ' two characters are CR and LF in either order.
                     intReceived = intReceived + myReader.Read(arrPackets, intReceived, 64)
                     If intReceived >= 2 Then
-                        If (arrPackets(intReceived - 2) = Chr(10) And arrPackets(intReceived - 1) = Chr(13)) Or (arrPackets(intReceived - 2) = Chr(13) And arrPackets(intReceived - 1) = Chr(10)) Then
+                        If (arrPackets(intReceived - 2) = ControlChars.Lf And arrPackets(intReceived - 1) = ControlChars.Cr) Or (arrPackets(intReceived - 2) = ControlChars.Cr And arrPackets(intReceived - 1) = ControlChars.Lf) Then
                             boolComplete = True
                         End If
                     End If
