@@ -5,7 +5,7 @@ Public Class RecordTests
 
     <Fact>
     Public Sub ResultRecordIsReadFromItsFixedColumnsWithNulsAfterIt()
-        Dim Record As String = "@003 012 004    1234.50     987.25".PadRight(94) & vbCrLf & New String(Chr(0), 40)
+        Dim Record As String = "@003 012 004    1234.50     987.25".PadRight(94) & vbCrLf & New String(ControlChars.NullChar, 40)
 
         Dim Data As InCapData = TranslateMeasurement(Record)
 
